@@ -67,21 +67,21 @@ Namespace FarPoint.Win.Spread
             End If
         End Sub
 
+        ''' <summary>The rows that every chosen column keeps; each filter item runs once.</summary>
         Friend Function ShownRows() As Integer()
-            Return Enumerable.Range(0, sheet.RowCount).Where(AddressOf IsShown).ToArray()
-        End Function
-
-        Private Function IsShown(ByVal row As Integer) As Boolean
+            Dim shown As IEnumerable(Of Integer) = Enumerable.Range(0, sheet.RowCount)
             For Each pair In chosen
-                Dim item = TryCast(pair.Value, BaseFilterItem)
+                Dim column As Integer = pair.Key
+                Dim choice As Object = pair.Value
+                Dim item = TryCast(choice, BaseFilterItem)
                 If item IsNot Nothing Then
-                    Dim kept() As Integer = item.Filter(pair.Key)
-                    If kept Is Nothing OrElse Array.IndexOf(kept, row) < 0 Then Return False
-                ElseIf Not pair.Value.Equals(Convert.ToString(sheet.GetValue(row, pair.Key))) Then
-                    Return False
+                    Dim kept() As Integer = If(item.Filter(column), {})
+                    shown = shown.Where(Function(row) kept.Contains(row))
+                Else
+                    shown = shown.Where(Function(row) choice.Equals(Convert.ToString(sheet.GetValue(row, column))))
                 End If
             Next
-            Return True
+            Return shown.ToArray()
         End Function
     End Class
 End Namespace

@@ -35,6 +35,7 @@ Namespace FarPoint.Win.Spread
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             Dim sheet As SheetView = ActiveSheet
+            Dim shown() As Integer = If(sheet.RowFilter Is Nothing, Enumerable.Range(0, sheet.RowCount).ToArray(), sheet.RowFilter.ShownRows())
             Dim x As Integer = 0
             For column = 0 To sheet.ColumnCount - 1
                 Dim width As Integer = sheet.Columns(column).Width
@@ -46,7 +47,7 @@ Namespace FarPoint.Win.Spread
                     ControlPaint.DrawComboButton(e.Graphics, x + width - ButtonWidth, 2, ButtonWidth - 2, HeaderHeight - 4, ButtonState.Normal)
                 End If
                 Dim y As Integer = HeaderHeight
-                For Each row In If(sheet.RowFilter Is Nothing, Enumerable.Range(0, sheet.RowCount).ToArray(), sheet.RowFilter.ShownRows())
+                For Each row In shown
                     Dim cell As New Rectangle(x, y, width, sheet.Rows(row).Height)
                     Dim value As Object = sheet.GetValue(row, column)
                     If TypeOf value Is Image AndAlso TypeOf sheet.Columns(column).CellType Is CellType.ImageCellType Then
