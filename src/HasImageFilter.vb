@@ -37,7 +37,7 @@ Public Class HasImageFilter
     ''' no row matches.
     ''' </summary>
     Public Overrides Function Filter(ByVal columnIndex As Integer) As Integer()
-        Dim col As New ArrayList()
+        Dim rowList As New ArrayList()
         Dim row As Integer = 0
         If sv Is Nothing Then
             Return Nothing
@@ -46,16 +46,16 @@ Public Class HasImageFilter
         For row = 0 To sv.RowCount - 1
             If (Not sv.GetValue(row, columnIndex) Is Nothing) Then
                 If TypeOf (sv.GetValue(row, columnIndex)) Is Image Then
-                    col.Add(row)
+                    rowList.Add(row)
                 End If
             End If
         Next
 
-        If col.Count > 0 Then
+        If rowList.Count > 0 Then
             ' The upper bound is Count - 1, so three matches give a three-element array.
-            Dim isInRowList(col.Count - 1) As Integer
-            col.CopyTo(isInRowList)
-            col.Clear()
+            Dim isInRowList(rowList.Count - 1) As Integer
+            rowList.CopyTo(isInRowList)
+            rowList.Clear()
             Return isInRowList
         End If
 

@@ -37,7 +37,7 @@ Public Class NoImageFilter
     ''' Image.
     ''' </summary>
     Public Overrides Function Filter(ByVal columnIndex As Integer) As Integer()
-        Dim col As New ArrayList()
+        Dim rowList As New ArrayList()
         Dim row As Integer = 0
         If sv Is Nothing Then
             Return Nothing
@@ -46,18 +46,18 @@ Public Class NoImageFilter
         For row = 0 To sv.RowCount - 1
             If (Not sv.GetValue(row, columnIndex) Is Nothing) Then
                 If Not TypeOf (sv.GetValue(row, columnIndex)) Is Image Then
-                    col.Add(row)
+                    rowList.Add(row)
                 End If
             Else
                 ' An empty cell counts as holding no image, so its row is kept.
-                col.Add(row)
+                rowList.Add(row)
             End If
         Next
 
-        If col.Count > 0 Then
-            Dim isInRowList(col.Count - 1) As Integer
-            col.CopyTo(isInRowList)
-            col.Clear()
+        If rowList.Count > 0 Then
+            Dim isInRowList(rowList.Count - 1) As Integer
+            rowList.CopyTo(isInRowList)
+            rowList.Clear()
             Return isInRowList
         End If
 
